@@ -81,7 +81,7 @@ Module CommonFunctions
         ' index are never reordered.
         keepOnTop = GetSetting(App.Title,
                                "Prefs",
-                               "keepOnTop",
+                               "KeepOnTop",
                                24)
 
         sortMode = GetSetting(App.Title,
@@ -419,7 +419,7 @@ Module CommonFunctions
     End Function
 
     ''' <summary>
-    ''' Matches files and folders alike. Only drive-letter paths count as absoluteDir-free;
+    ''' Matches files and folders alike. Only drive-letter and "/" paths count as absoluteDir-free;
     ''' everything else, including UNC paths, is joined to absoluteDir.
     ''' </summary>
     Function doesFileExist(ByVal sFileName As String) As Boolean
@@ -451,8 +451,9 @@ Module CommonFunctions
 
     Private Function isThisAUserPreference(ByVal File As String) As Boolean
 
-        ' True when characters 2 and 3 are ":\", so "C:\x" is true and "Stock\a.pod" is false.
-        Return Right$(Left$(File, 3), 2) = ":\"
+        ' True when characters 2 and 3 are ":\" or the path starts with "/", so "C:\x" and "/home/x"
+        ' are true and "Stock\a.pod" is false.
+        Return Right$(Left$(File, 3), 2) = ":\" OrElse Left$(File, 1) = "/"
 
     End Function
 
@@ -473,7 +474,7 @@ Module CommonFunctions
         ' INSTR returns the first occurrence of the searched character
         ' it accepts two parameters: (searched string, searched character)
 
-        NullChrPosition = InStr(OriginalStr, Chr$(0))
+        NullChrPosition = InStr(OriginalStr, Chr(0))
 
         ' If there is a Chr$(0) in OriginalStr
         If NullChrPosition > 0 Then

@@ -1,7 +1,9 @@
 ''' <summary>
-''' Common list members: item count, selection, adding, removing and clearing items.
+''' Common list members: item text by position, item count, selection, adding, removing and
+''' clearing items.
 ''' </summary>
 Public Interface IVB6List
+    Default Property List(index As Integer) As String
     ReadOnly Property ListCount As Integer
     Property ListIndex As Integer
     Property Selected(index As Integer) As Boolean

@@ -290,7 +290,7 @@ Module ShortcutsPlus
         Try
             oLink = New CShortcut
 
-            sName = LCase(Path.GetFileName(sFile))
+            sName = LCase(System.IO.Path.GetFileName(sFile))
             sTarget = App.Path & "\" & App.EXEName & ".exe"
             sArg = "/i " & sFile
             sDesc = "INI Swapper"

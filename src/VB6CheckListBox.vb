@@ -8,7 +8,7 @@ Public Class VB6CheckListBox
         MyBase.CheckOnClick = True
     End Sub
 
-    Public Property List(ByVal index As Integer) As String
+    Default Public Property List(ByVal index As Integer) As String Implements IVB6List.List
         Get
             If (index < 0 OrElse index >= Me.Items.Count) Then Return ""
             Return Convert.ToString(Me.Items(index))

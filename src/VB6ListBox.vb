@@ -5,7 +5,7 @@ Public Class VB6ListBox
     Inherits ListBox
     Implements IVB6List
 
-    Public Property List(ByVal index As Integer) As String
+    Default Public Property List(ByVal index As Integer) As String Implements IVB6List.List
         Get
             ' Out-of-range positions read as an empty string instead of throwing.
             If (index < 0 OrElse index >= Me.Items.Count) Then Return ""

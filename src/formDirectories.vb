@@ -12,6 +12,25 @@ Public Class formDirectories
 
     End Sub
 
+    Private Sub formDirectories_Load(sender As Object, e As EventArgs)
+
+        ' The control arrays are not WithEvents, so their handlers are attached here.
+        For i As Integer = 0 To 3
+            AddHandler comBrowse(i).Click, AddressOf comBrowse_Click
+            AddHandler comClear(i).Click, AddressOf comClear_Click
+        Next
+        For Each c In comClose : AddHandler c.Click, AddressOf comClose_Click : Next
+        For Each c In opKeepOnTop : AddHandler c.CheckedChanged, AddressOf opKeepOnTop_Changed : Next
+
+        txtMainPath.Text = GetSetting(App.Title, "Prefs", "MainPath", "")
+        ' Fills the userDir labels with the saved folders that still exist.
+        getUserPreferences("preferences")
+        opKeepOnTop(If(LCase$(sortMode) = "yes", 1, 0)).Checked = True
+        txtKeepOnTop.Text = CStr(keepOnTop)
+        ApplyKeepOnTopUI()
+
+    End Sub
+
     Private Sub comBrowse_Click(sender As Object, e As EventArgs)
 
         Dim whichBrowse As Integer, newPath As String
