@@ -15,11 +15,9 @@ Public Class Game
     Public Sub New()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "zenlerio-" & Guid.NewGuid().ToString("N"))
         Run("bash", Quote(IO.Path.Combine(Stubs, "make-game.sh")) & " " & Quote(Folder))
-        Try
-            DeleteSetting("Zenlerio")
-        Catch
-        End Try
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\Zenlerio", False)
         SaveSetting("Zenlerio", "Prefs", "MainPath", Folder)
+        Modal.Seen.Clear()
     End Sub
 
     Public Shared ReadOnly Property Stubs As String
@@ -47,6 +45,19 @@ Public Class Game
         Return IO.Path.Combine(Folder, name)
     End Function
 
+    ''' <summary>Writes a file of the game folder, one line for each text.</summary>
+    Public Sub Write(name As String, ParamArray lines() As String)
+        File.WriteAllText(FileIn(name), String.Join(vbCrLf, lines))
+    End Sub
+
+    ''' <summary>Starts the built program in the game folder, as a user starts it there.</summary>
+    Public Function Launch(args As String) As Process
+        For Each name In {"Zenlerio.exe", "libkernel32.so"}
+            File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), FileIn(name), True)
+        Next
+        Return Process.Start(New ProcessStartInfo("mono", "Zenlerio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = Folder})
+    End Function
+
     ''' <summary>The main window, loaded and shown as Startup.Main does.</summary>
     Public Function Start() As Global.Zenlerio.Form1
         Global.Zenlerio.My.MyProject.Forms.Form1 = Nothing
@@ -60,10 +71,9 @@ Public Class Game
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             f.Dispose()
         Next
-        Try
-            Directory.Delete(Folder, True)
-        Catch
-        End Try
+        For Each gameDir In {Folder, Folder & "-extra"}
+            If Directory.Exists(gameDir) Then Directory.Delete(gameDir, True)
+        Next
     End Sub
 
 End Class
