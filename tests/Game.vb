@@ -1,6 +1,6 @@
 ''' <summary>
 ''' A fresh stand-in game folder for each test (stubs/make-game.sh), saved as the main path with
-''' every other preference cleared, and Form1 loaded the way Startup.Main loads it.
+''' every other preference at its default, and Form1 loaded the way Startup.Main loads it.
 ''' </summary>
 Public Class Game
     Implements IDisposable
@@ -15,8 +15,13 @@ Public Class Game
     Public Sub New()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "zenlerio-" & Guid.NewGuid().ToString("N"))
         Run("bash", Quote(IO.Path.Combine(Stubs, "make-game.sh")) & " " & Quote(Folder))
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\Zenlerio", False)
-        SaveSetting("Zenlerio", "Prefs", "MainPath", Folder)
+        For Each pref In {"MainPath=" & Folder, "ToolbarDisplay=yes", "ViewMode=2", "SortMode=no", "KeepOnTop=24"}
+            SaveSetting("Zenlerio", "Prefs", pref.Split("="c)(0), pref.Split("="c)(1))
+        Next
+        For i = 0 To 3
+            SaveSetting("Zenlerio", "userDir", "path(" & i & ")", "")
+        Next
+        SaveSetting("Zenlerio", "Window", "Width", "0")
         Modal.Seen.Clear()
     End Sub
 

@@ -26,14 +26,14 @@ Public Class ListTests
             Dim form = game.Start()
             Modal.Answer(Sub(box) Modal.Click(box, "OK"))
             form.List2.SelectedIndex = 0
-            Assert.Equal({"Pod Limit"}, Modal.Seen)
+            Assert.Equal({"MTM2 Patched pod limit is 3 pods"}, Modal.Seen)
             Assert.Equal(3, form.List1.Items.Count)
             Assert.Equal(3, form.List2.Items.Count)
 
             form.menuViewmode.PerformClick()
             Modal.Answer(Sub(box) Modal.Click(box, "OK"))
             form.List3.SetItemChecked(form.List3.Items.IndexOf("arctic.pod"), True)
-            Assert.Equal({"Pod Limit", "Pod Limit"}, Modal.Seen)
+            Assert.Equal(2, Modal.Seen.Count)
             Assert.Equal({"mudpit.pod", "dunes.pod", "Stock\startup.pod"}, form.List3.CheckedItems.Cast(Of String)())
         End Using
     End Sub

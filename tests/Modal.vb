@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Answers the next modal window, a message box or a dialog, as a user would: a timer that ticks
-''' inside its modal loop finds it and hands it to the answer.
+''' inside its modal loop finds it, notes its title (a message box's text) in Seen and hands it to
+''' the answer.
 ''' </summary>
 Public Module Modal
 
@@ -13,7 +14,9 @@ Public Module Modal
                 For Each f As Form In Application.OpenForms
                     If f.Modal Then
                         timer.Dispose()
-                        Seen.Add(f.Text)
+                        ' A message box's text is not one of its controls: Mono keeps it in a field.
+                        Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        Seen.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                         answer(f)
                         Return
                     End If
