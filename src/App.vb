@@ -85,12 +85,29 @@ Module App
 		Get
 			Try
 				' The count includes this process, hence more than one. Matching is by process
-				' name only, and any failure reads as no previous instance.
-				Return (System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess().ProcessName).Length > 1)
+				' name, and any failure reads as no previous instance. Under Mono another instance
+				' is named after the runtime, so the command lines in /proc are matched as well.
+				Dim name As String = System.Diagnostics.Process.GetCurrentProcess().ProcessName
+				Return (System.Diagnostics.Process.GetProcessesByName(name).Length > 1) OrElse
+				       (Directory.Exists("/proc") AndAlso System.Diagnostics.Process.GetProcesses().Count(Function(p) RunsAssembly("/proc/" & p.Id, name)) > 1)
 			Catch e As Exception
 				Return False
 			End Try
 		End Get
 	End Property
+	
+	' True when the /proc entry is a Mono runtime whose first argument that is not an option is
+	' the named assembly.
+	'
+	Private Function RunsAssembly(ByVal procDir As String, ByVal name As String) As Boolean
+		Try
+			Dim args As String() = File.ReadAllText(procDir & "/cmdline").Split(ChrW(0))
+			Dim assembly As String = args.Skip(1).FirstOrDefault(Function(a) Not a.StartsWith("-"))
+			Return System.IO.Path.GetFileName(args(0)).StartsWith("mono") AndAlso assembly IsNot Nothing AndAlso
+			       String.Equals(System.IO.Path.GetFileNameWithoutExtension(assembly), name, StringComparison.OrdinalIgnoreCase)
+		Catch
+			Return False
+		End Try
+	End Function
 	
 End Module

@@ -60,7 +60,8 @@ Public Class Game
         For Each name In {"Zenlerio.exe", "libkernel32.so"}
             File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), FileIn(name), True)
         Next
-        Return Process.Start(New ProcessStartInfo("mono", "Zenlerio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = Folder})
+        ' Mono splits the arguments as a Unix shell does, where a backslash escapes.
+        Return Process.Start(New ProcessStartInfo("mono", "Zenlerio.exe " & args.Replace("\", "\\")) With {.UseShellExecute = False, .WorkingDirectory = Folder})
     End Function
 
     ''' <summary>The main window, loaded and shown as Startup.Main does.</summary>
