@@ -2,10 +2,6 @@ Imports Zenlerio
 
 Public Class DialogTests
 
-    Private Shared Function Items(list As ListBox) As String()
-        Return list.Items.Cast(Of String)().ToArray()
-    End Function
-
     <Fact>
     Public Sub SetPaths_OpensFilledBrowsesClearsAndSavesThenReloads()
         Using game As New Game()
@@ -162,7 +158,7 @@ Public Class DialogTests
             Dim about = Global.Zenlerio.My.MyProject.Forms.FormAbout
             Assert.Equal("Zenlerio", about.lblTitle.Text)
             Assert.Equal("v1.0.0", about.lblVersion.Text)
-            Assert.Equal("Pod list manager for a game folder's pod.ini", about.lblDescription.Text)
+            Assert.Equal("Manages a game folder's pod list", about.lblDescription.Text)
             GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
                 .Invoke(about.lnkHome, {New LinkLabelLinkClickedEventArgs(about.lnkHome.Links(0))})
             Assert.False(about.lnkHome.LinkVisited)

@@ -2,10 +2,6 @@ Imports Zenlerio
 
 Public Class FileTests
 
-    Private Shared Function Items(list As ListBox) As String()
-        Return list.Items.Cast(Of String)().ToArray()
-    End Function
-
     <Fact>
     Public Sub FileMenu_SaveSaveAndExitAndCancel()
         Using game As New Game()

@@ -7,11 +7,6 @@ Public Class Game
 
     Public ReadOnly Folder As String
 
-    Shared Sub New()
-        ' Saved settings and shortcuts go to a home folder of the tests' own.
-        Environment.SetEnvironmentVariable("HOME", IO.Path.Combine(IO.Path.GetTempPath(), "zenlerio-home-" & Process.GetCurrentProcess().Id))
-    End Sub
-
     Public Sub New()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "zenlerio-" & Guid.NewGuid().ToString("N"))
         Run("bash", Quote(IO.Path.Combine(Stubs, "make-game.sh")) & " " & Quote(Folder))
@@ -83,3 +78,11 @@ Public Class Game
     End Sub
 
 End Class
+
+Public Module ListItems
+
+    Public Function Items(list As ListBox) As String()
+        Return list.Items.Cast(Of String)().ToArray()
+    End Function
+
+End Module
