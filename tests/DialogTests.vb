@@ -136,9 +136,7 @@ Public Class DialogTests
     <InlineData(2918400, 3, "InstallationDirectory", "DisplayName", "Microsoft Monster Truck Madness 2 Trial")>
     Public Sub RegistryInfo_WritesAndReadsBackEachEditionsValues(size As Integer, reset As Integer, pathName As String, uninstallName As String, uninstallValue As String)
         Using game As New Game()
-            Using exe As New FileStream(game.FileIn("monster.exe"), FileMode.Open)
-                exe.SetLength(size)
-            End Using
+            game.SetExeSize(size)
             Dim form = game.Start()
             form.menuPrefs(1).PerformClick()
             Dim reg = Global.Zenlerio.My.MyProject.Forms.FormReg

@@ -9,7 +9,8 @@ Public Class Game
 
     Public Sub New()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "zenlerio-" & Guid.NewGuid().ToString("N"))
-        Run("bash", Quote(IO.Path.Combine(Stubs, "make-game.sh")) & " " & Quote(Folder))
+        Dim make As New ProcessStartInfo("bash", """" & IO.Path.Combine(Stubs, "make-game.sh") & """ """ & Folder & """") With {.UseShellExecute = False}
+        Process.Start(make).WaitForExit()
         For Each pref In {"MainPath=" & Folder, "ToolbarDisplay=yes", "ViewMode=2", "SortMode=no", "KeepOnTop=24"}
             SaveSetting("Zenlerio", "Prefs", pref.Split("="c)(0), pref.Split("="c)(1))
         Next
@@ -20,7 +21,7 @@ Public Class Game
         Modal.Seen.Clear()
     End Sub
 
-    Public Shared ReadOnly Property Stubs As String
+    Private Shared ReadOnly Property Stubs As String
         Get
             Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
             Do Until Directory.Exists(IO.Path.Combine(dir, "stubs"))
@@ -29,17 +30,6 @@ Public Class Game
             Return IO.Path.Combine(dir, "stubs")
         End Get
     End Property
-
-    Public Shared Function Quote(s As String) As String
-        Return """" & s & """"
-    End Function
-
-    Public Shared Function Run(exe As String, args As String, Optional dir As String = Nothing) As Integer
-        Using p As Process = Process.Start(New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .WorkingDirectory = If(dir, Environment.CurrentDirectory)})
-            p.WaitForExit()
-            Return p.ExitCode
-        End Using
-    End Function
 
     Public Function FileIn(name As String) As String
         Return IO.Path.Combine(Folder, name)
@@ -50,9 +40,16 @@ Public Class Game
         File.WriteAllText(FileIn(name), String.Join(vbCrLf, lines))
     End Sub
 
+    ''' <summary>Gives monster.exe another size, and so the game another edition.</summary>
+    Public Sub SetExeSize(size As Integer)
+        Using exe As New FileStream(FileIn("monster.exe"), FileMode.Open)
+            exe.SetLength(size)
+        End Using
+    End Sub
+
     ''' <summary>Starts the built program in the game folder, as a user starts it there.</summary>
     Public Function Launch(args As String) As Process
-        For Each name In {"Zenlerio.exe", "libkernel32.so"}
+        For Each name In {"Zenlerio.exe", "Zenlerio.exe.config", "libkernel32.so"}
             File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), FileIn(name), True)
         Next
         ' Mono splits the arguments as a Unix shell does, where a backslash escapes.

@@ -6,8 +6,8 @@ Public Class StartTests
     Public Sub Start_ShowsPodiniLeftOtherPodsRightEditionAndLimit()
         Using game As New Game()
             Dim form = game.Start()
-            Assert.Equal({"mudpit.pod", "dunes.pod", "Stock\startup.pod"}, form.List1.Items.Cast(Of String)())
-            Assert.Equal({"arctic.pod", "canyon.pod", "quarry.pod"}, form.List2.Items.Cast(Of String)())
+            Assert.Equal({"mudpit.pod", "dunes.pod", "Stock\startup.pod"}, Items(form.List1))
+            Assert.Equal({"arctic.pod", "canyon.pod", "quarry.pod"}, Items(form.List2))
             Assert.Equal("MTM2 Patched", form.Text)
             Assert.Equal("3/24", form.Label3.Text)
             Assert.Equal("3", form.Label4.Text)
@@ -20,9 +20,7 @@ Public Class StartTests
     <InlineData(2925569, "Unknown")>
     Public Sub Start_TellsTheEditionOnlyByExactSize(size As Integer, edition As String)
         Using game As New Game()
-            Using exe As New FileStream(game.FileIn("monster.exe"), FileMode.Open)
-                exe.SetLength(size)
-            End Using
+            game.SetExeSize(size)
             Dim form = game.Start()
             Assert.Equal(edition, form.Text)
             Assert.Equal(edition <> "MTM1 Patched", form.menuReset.Enabled)
