@@ -29,6 +29,8 @@ Module CommandLine
         ' "C:\a.ini"}.
         tempArray2 = Split(tempArray(1), " ", 2)
         If UBound(tempArray2) <> 1 Then Exit Function
+        ' A quoted path, as a file association or a path with spaces gives it, loses its quotes.
+        tempArray2(1) = Replace(tempArray2(1), """", "")
 
         '///determine opening or installing/////
         Select Case Left(LCase(LTrim(tempArray2(0))), 1)

@@ -38,8 +38,9 @@ Module DirectoryBrowse
     End Function
 
     ''' <summary>
-    ''' Returns the short (8.3) form of a path. If the API call returns 0, the name is returned
-    ''' unchanged, so callers always get a usable string.
+    ''' Returns the short (8.3) form of a path. If the API call returns 0, or the larger size that a
+    ''' short form too long for the buffer needs, the name is returned unchanged, so callers always
+    ''' get a usable string.
     ''' </summary>
     Friend Function sGetShortFileName(ByVal Filename As String) As String
         Dim sb As New  _
@@ -48,7 +49,7 @@ Module DirectoryBrowse
         '---get the short pathname---
         ret = GetShortPathName(Filename, sb, PATH_LEN)
         '---if error, return the original file name---
-        If ret = 0 Then
+        If ret = 0 OrElse ret > PATH_LEN Then
             sGetShortFileName = Filename
         Else
             '---if sucessful, return the short pathname---

@@ -82,8 +82,8 @@ Module MyRegStuff
             'GET MAIN
             tmpStr = GetAllKeyNames(baseDir)
             ' One label pair per value name. The slots run 0-6 here, 0-4 for DirectPlay and 0-2
-            ' for uninstall, as cleared above.
-            For i = LBound(tmpStr) To UBound(tmpStr)
+            ' for uninstall, as cleared above; names past the last slot are not shown.
+            For i = LBound(tmpStr) To Math.Min(UBound(tmpStr), UBound(.mLabel))
                 .mLabel(i).Text = tmpStr(i)
                 .mValue(i).Text = GetKeyValue(baseDir, tmpStr(i))
             Next
@@ -93,7 +93,7 @@ Module MyRegStuff
                MTM_VERSION <> "MTM1 Patched" And _
                MTM_VERSION <> "Unknown" Then
                 tmpStr = GetAllKeyNames(dpDir)
-                For i = LBound(tmpStr) To UBound(tmpStr)
+                For i = LBound(tmpStr) To Math.Min(UBound(tmpStr), UBound(.dpLabel))
                     .dpLabel(i).Text = tmpStr(i)
                     .dpValue(i).Text = GetKeyValue(dpDir, tmpStr(i))
                 Next
@@ -101,7 +101,7 @@ Module MyRegStuff
 
             'GET UNINSTALL DETAILS
             tmpStr = GetAllKeyNames(uDir)
-            For i = LBound(tmpStr) To UBound(tmpStr)
+            For i = LBound(tmpStr) To Math.Min(UBound(tmpStr), UBound(.uLabel))
                 .uLabel(i).Text = tmpStr(i)
                 .uValue(i).Text = GetKeyValue(uDir, tmpStr(i))
             Next
@@ -275,10 +275,11 @@ Module MyRegStuff
         base_array(0) = "inifile\shell\zenlerioO\command"
         base_array(1) = "inifile\shell\zenlerioI\command"
         base_array(2) = "inifile\shell\zenlerioD\command"
-        ' %1 receives the clicked file's path, and the switch selects the action.
-        prefix_array(0) = App.Path & "\" & App.EXEName & ".exe /open %1"
-        prefix_array(1) = App.Path & "\" & App.EXEName & ".exe /install %1"
-        prefix_array(2) = App.Path & "\" & App.EXEName & ".exe /desktop %1"
+        ' %1 receives the clicked file's path, and the switch selects the action. Both paths are
+        ' quoted, as either may hold spaces.
+        prefix_array(0) = """" & App.Path & "\" & App.EXEName & ".exe"" /open ""%1"""
+        prefix_array(1) = """" & App.Path & "\" & App.EXEName & ".exe"" /install ""%1"""
+        prefix_array(2) = """" & App.Path & "\" & App.EXEName & ".exe"" /desktop ""%1"""
         For i = 0 To UBound(base_array)
             If CreateValue(&H80000000, base_array(i), propDefault, prefix_array(i)) = True Then
                 sCounter = sCounter + 1

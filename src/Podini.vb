@@ -62,11 +62,14 @@ Module Podini
 
                 End Using
 
-                removeDuplicates(.List1)
+                ' In view mode 1 the entries went into List3.
+                removeDuplicates(If(ViewMode = 1, .List3, .List1))
 
                 upDateCounters()
 
-            Catch
+            Catch ex As Exception
+
+                MessageBox.Show("Could not read:" & vbCrLf & podiniPath & vbCrLf & vbCrLf & ex.Message, "Open failed", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
             End Try
 
@@ -93,11 +96,14 @@ Module Podini
 
                     If MessageBox.Show("Pod.ini does not exist." & ControlChars.CrLf & "Do you want to create it now?", "File Not Found", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
 
-                        ' Creates pod.ini from whatever is currently in the lists.
+                        ' Creates pod.ini from whatever is currently in the lists, unless the write
+                        ' fails.
                         writePodini()
-                        doesPodiniExist = "true"
-                        .menuFile(0).Enabled = True
-                        .toolbar(8).Enabled = True
+                        If doesFileExist(podiniFile) Then
+                            doesPodiniExist = "true"
+                            .menuFile(0).Enabled = True
+                            .toolbar(8).Enabled = True
+                        End If
 
                     End If
 
@@ -286,7 +292,7 @@ Module Podini
             Try
 
                 ' Overwrites the file, using the same count-then-names layout that readPodini
-                ' reads. Write errors are swallowed.
+                ' reads. A write error is shown.
                 Using FileWriter As New StreamWriter(podiniPath, False)
 
                     FileWriter.WriteLine(.List1.ListCount)
@@ -299,7 +305,9 @@ Module Podini
 
                 End Using
 
-            Catch
+            Catch ex As Exception
+
+                MessageBox.Show("Could not write:" & vbCrLf & podiniPath & vbCrLf & vbCrLf & ex.Message, "Save failed", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
             End Try
 

@@ -270,10 +270,11 @@ Module ShortcutsPlus
             If Index = 0 Or Index = 2 Or Index = 4 Then
                 oLink = Nothing
             End If
-            ' This sits inside the Try, so any exception above skips this refresh and is discarded
-            ' without a message.
+            ' An exception above skips this refresh; the Catch shows it and refreshes the ticks.
             shortcutLinkCheck("all")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Shortcut", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            shortcutLinkCheck("all")
         End Try
     End Sub
 

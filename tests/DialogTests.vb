@@ -5,7 +5,8 @@ Public Class DialogTests
     <Fact>
     Public Sub SetPaths_OpensFilledBrowsesClearsAndSavesThenReloads()
         Using game As New Game()
-            Dim extra = Directory.CreateDirectory(game.Folder & "-extra").FullName
+            ' Its path is longer than the 164 characters the program keeps for a short path.
+            Dim extra = Directory.CreateDirectory(game.Folder & "-extra/" & New String("x"c, 170)).FullName
             File.WriteAllText(IO.Path.Combine(extra, "bonus.pod"), "")
             SaveSetting("Zenlerio", "userDir", "path(1)", extra)
             Dim form = game.Start()

@@ -21,6 +21,14 @@ Public Class FileTests
             form.commFile(1).PerformClick()
             Assert.True(form.IsDisposed)
             Assert.Equal({"3", "dunes.pod", "Stock\startup.pod", "arctic.pod"}, File.ReadAllLines(podini))
+
+            ' pod.ini on a full disk: the failed save is shown.
+            form = game.Start()
+            File.Delete(podini)
+            Process.Start("ln", "-s /dev/full " & podini).WaitForExit()
+            Modal.Answer(Sub(box) Modal.Click(box, "OK"))
+            form.menuFile(2).PerformClick()
+            Assert.StartsWith("Could not write", Modal.Seen.Single())
         End Using
     End Sub
 

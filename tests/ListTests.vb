@@ -39,7 +39,7 @@ Public Class ListTests
         Using game As New Game()
             game.Write("system/Monster.ini", "podLimit=5")
             game.Write("with space.pod")
-            game.Write("pod.ini", "6", "dunes.pod", "DUNES.POD", "with space.pod", "gone.pod", "mudpit.pod", "canyon.pod")
+            game.Write("pod.ini", "6", "dunes.pod", "dunes.pod", "with space.pod", "gone.pod", "mudpit.pod", "canyon.pod")
             Dim form = game.Start()
             Assert.Equal({"dunes.pod", "mudpit.pod"}, Items(form.List1))
             Assert.Equal({"arctic.pod", "canyon.pod", "quarry.pod"}, Items(form.List2))

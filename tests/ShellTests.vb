@@ -27,7 +27,7 @@ Public Class ShellTests
             Modal.Answer(Sub(box) Modal.Click(box, "OK"))
             form.menuShortcuts(5).PerformClick()
             Dim command = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("inifile\shell\zenlerioI\command")
-            Assert.Equal(Global.Zenlerio.App.Path & "\Zenlerio.exe /install %1", command.GetValue(""))
+            Assert.Equal("""" & Global.Zenlerio.App.Path & "\Zenlerio.exe"" /install ""%1""", command.GetValue(""))
             form.menuPrefs(1).PerformClick()
             Modal.Answer(Sub(box) Modal.Click(box, "OK"))
             Global.Zenlerio.My.MyProject.Forms.FormReg.menuEx(6).PerformClick()
@@ -39,7 +39,8 @@ Public Class ShellTests
     <Fact>
     Public Sub CommandLine_InstallsOrPutsAShortcutOnTheDesktopAndCloses()
         Using game As New Game()
-            Using install = game.Launch("/install ini\race.ini")
+            File.Copy(game.FileIn("ini/race.ini"), game.FileIn("ini/my race.ini"))
+            Using install = game.Launch("/install ""ini\my race.ini""")
                 Assert.True(install.WaitForExit(20000))
             End Using
             Assert.Equal({"3", "canyon.pod", "quarry.pod", "arctic.pod"}, File.ReadAllLines(game.FileIn("pod.ini")))
