@@ -1,6 +1,5 @@
 Public Class FormReg
 
-    ' START FormReg
     Private Sub FormReg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim I As Integer
 
@@ -72,4 +71,3 @@ Public Class FormReg
     End Sub
 
 End Class
-' END FormReg
