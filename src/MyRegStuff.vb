@@ -148,8 +148,7 @@ Module MyRegStuff
             kname(6) = "VersionType" : kvalue(6) = "TrialVersion"
             kname(7) = "InstalledGroup" : kvalue(7) = "1"
         End If
-        ' &H80000002 is the LocalMachine hive in CReadWriteEasyReg.RootKey.
-        regedit_writeValues(&H80000002, dir, kname, kvalue, lastNum)
+        regedit_writeValues(HKEY_LOCAL_MACHINE, dir, kname, kvalue, lastNum)
     End Sub
 
     Public Sub regedit_setUninstall(ByVal thisVersion As String)
@@ -173,7 +172,7 @@ Module MyRegStuff
             kname(1) = "DisplayName" : kvalue(1) = "Microsoft Monster Truck Madness 2 Trial"
             kname(2) = "UninstallString" : kvalue(2) = absoluteDir & "\UNINSTAL.EXE"
         End If
-        regedit_writeValues(&H80000002, dir, kname, kvalue, lastNum)
+        regedit_writeValues(HKEY_LOCAL_MACHINE, dir, kname, kvalue, lastNum)
     End Sub
 
     Public Sub regedit_setDirectPlay(ByVal thisVersion As String)
@@ -199,7 +198,7 @@ Module MyRegStuff
             kname(4) = "CurrentDirectory" : kvalue(4) = absoluteDir
             kname(5) = "Path" : kvalue(5) = absoluteDir
         End If
-        regedit_writeValues(&H80000002, dir, kname, kvalue, lastNum)
+        regedit_writeValues(HKEY_LOCAL_MACHINE, dir, kname, kvalue, lastNum)
     End Sub
 
     ''' <summary>
@@ -226,8 +225,7 @@ Module MyRegStuff
             kname(2) = "Key" : kvalue(2) = "<TRAXX_REGISTRATION_KEY>"
             dir = "Software\SoftParts\Traxx\1.0"
         End If
-        ' &H80000001 is the CurrentUser hive, so these settings are per user.
-        regedit_writeValues(&H80000001, dir, kname, kvalue, lastNum)
+        regedit_writeValues(HKEY_CURRENT_USER, dir, kname, kvalue, lastNum)
     End Sub
 
     Public Sub regedit_delExternals(ByVal what As String)
@@ -241,7 +239,7 @@ Module MyRegStuff
             dir = "Software\SoftParts\Traxx"
             kname(1) = "1.0" : txt = "Traxx "
         End If
-        If deleteDirectory(&H80000001, dir, kname(1)) = True Then
+        If deleteDirectory(HKEY_CURRENT_USER, dir, kname(1)) = True Then
             MessageBox.Show(txt & "key deleted!")
         Else
             MessageBox.Show("Not done or nothing to delete.")
@@ -268,7 +266,7 @@ Module MyRegStuff
         ' effect.
         Dim sCounter As Integer
         For i = 0 To UBound(base_array)
-            If CreateValue(&H80000000, base_array(i), propDefault, prefix_array(i)) = True Then
+            If CreateValue(HKEY_CLASSES_ROOT, base_array(i), propDefault, prefix_array(i)) = True Then
                 sCounter = sCounter + 1
             End If
         Next
@@ -281,7 +279,7 @@ Module MyRegStuff
         prefix_array(1) = """" & App.Path & "\" & App.EXEName & ".exe"" /install ""%1"""
         prefix_array(2) = """" & App.Path & "\" & App.EXEName & ".exe"" /desktop ""%1"""
         For i = 0 To UBound(base_array)
-            If CreateValue(&H80000000, base_array(i), propDefault, prefix_array(i)) = True Then
+            If CreateValue(HKEY_CLASSES_ROOT, base_array(i), propDefault, prefix_array(i)) = True Then
                 sCounter = sCounter + 1
             End If
         Next
@@ -299,7 +297,7 @@ Module MyRegStuff
         Dim sCounter As Integer
         ' Removes the three "command" children first, then the verb keys themselves below.
         For i = 0 To 2
-            If deleteDirectory(&H80000000, base_array(i), suffix_array(0)) = True Then
+            If deleteDirectory(HKEY_CLASSES_ROOT, base_array(i), suffix_array(0)) = True Then
                 sCounter = sCounter + 1
             End If
         Next
@@ -310,7 +308,7 @@ Module MyRegStuff
         suffix_array(1) = "zenlerioI"
         suffix_array(2) = "zenlerioD"
         For i = 0 To 2
-            If deleteDirectory(&H80000000, base_array(0), suffix_array(i)) = True Then
+            If deleteDirectory(HKEY_CLASSES_ROOT, base_array(0), suffix_array(i)) = True Then
                 sCounter = sCounter + 1
             End If
         Next
@@ -453,11 +451,11 @@ Public Class CReadWriteEasyReg
         Dim rKey As RegistryHive
 
         Select Case rt
-            Case &H80000000 : rKey = RegistryHive.ClassesRoot
-            Case &H80000001 : rKey = RegistryHive.CurrentUser
-            Case &H80000002 : rKey = RegistryHive.LocalMachine
-            Case &H80000003 : rKey = RegistryHive.Users
-            Case &H80000005 : rKey = RegistryHive.CurrentConfig
+            Case HKEY_CLASSES_ROOT : rKey = RegistryHive.ClassesRoot
+            Case HKEY_CURRENT_USER : rKey = RegistryHive.CurrentUser
+            Case HKEY_LOCAL_MACHINE : rKey = RegistryHive.LocalMachine
+            Case HKEY_USERS : rKey = RegistryHive.Users
+            Case HKEY_CURRENT_CONFIG : rKey = RegistryHive.CurrentConfig
             ' Unlisted codes fall back to LocalMachine.
             Case Else : rKey = RegistryHive.LocalMachine
         End Select
