@@ -46,7 +46,7 @@ Module CommonFunctions
 
         For aa = 0 To 3
 
-            Dim FPath As String = "path(" & CStr(aa) & ")"
+            Dim FPath As String = "path(" & aa & ")"
             Dim thisPath As String = GetSetting(App.Title,
                                                 "userDir",
                                                 FPath,
@@ -104,7 +104,7 @@ Module CommonFunctions
             ' In view mode 1 this copies either the selected or the unselected entries, headed by
             ' their count. For example, with 10 entries and 3 selected, selected=False writes "7"
             ' and then 7 names.
-            strData.Append(CStr(If(selected, thisList.SelCount, thisList.ListCount - thisList.SelCount)))
+            strData.Append(If(selected, thisList.SelCount, thisList.ListCount - thisList.SelCount))
 
             For Index As Integer = 0 To thisList.ListCount - 1
 
@@ -115,7 +115,7 @@ Module CommonFunctions
         Else
 
             ' Same layout that pod.ini uses: a count line, then one entry per line.
-            strData.Append(CStr(thisList.ListCount))
+            strData.Append(thisList.ListCount)
 
             For Index As Integer = 0 To thisList.ListCount - 1
 
@@ -445,7 +445,7 @@ Module CommonFunctions
     Function numSpaces(ByVal source As String) As Integer
 
         ' Counts spaces by the length difference, so "a b c" gives 2.
-        Return CInt(Len(source) - Len(Replace(source, " ", "")))
+        Return Len(source) - Len(Replace(source, " ", ""))
 
     End Function
 

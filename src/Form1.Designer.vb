@@ -139,13 +139,13 @@ Partial Class Form1
       Dim i As Integer
       For i = 0 To 10
          Dim btn As New System.Windows.Forms.Button()
-         btn.Name = "toolbar" & CStr(i)
-         btn.Tag = CInt(i)  ' stores the index so the Click handler can identify which button fired
+         btn.Name = "toolbar" & i
+         btn.Tag = i  ' stores the index so the Click handler can identify which button fired
          btn.Location = New System.Drawing.Point(toolbarLeft(i), 0)
          btn.Size = New System.Drawing.Size(25, 25)
          btn.FlatStyle = System.Windows.Forms.FlatStyle.Flat
          btn.TabStop = False
-         btn.Image = AppResources.LoadImage("tb" & CStr(i) & ".png")
+         btn.Image = AppResources.LoadImage("tb" & i & ".png")
          btn.FlatAppearance.BorderSize = 0
          toolbarTips.SetToolTip(btn, toolbarText(i))
          Me.toolbar(i) = btn
@@ -160,21 +160,21 @@ Partial Class Form1
       ReDim commFile(2)
       commFile(0) = New System.Windows.Forms.Button()
       commFile(0).Name = "commFile0"
-      commFile(0).Tag = CInt(0)
+      commFile(0).Tag = 0
       commFile(0).Text = "Save && &Launch"
       commFile(0).Location = New System.Drawing.Point(40, 344)
       commFile(0).Size = New System.Drawing.Size(100, 33)
 
       commFile(1) = New System.Windows.Forms.Button()
       commFile(1).Name = "commFile1"
-      commFile(1).Tag = CInt(1)
+      commFile(1).Tag = 1
       commFile(1).Text = "Save && E&xit"
       commFile(1).Location = New System.Drawing.Point(160, 344)
       commFile(1).Size = New System.Drawing.Size(100, 33)
 
       commFile(2) = New System.Windows.Forms.Button()
       commFile(2).Name = "commFile2"
-      commFile(2).Tag = CInt(2)
+      commFile(2).Tag = 2
       commFile(2).Text = "&Cancel"
       commFile(2).Location = New System.Drawing.Point(280, 344)
       commFile(2).Size = New System.Drawing.Size(100, 33)
@@ -204,8 +204,8 @@ Partial Class Form1
 
       For i = 0 To 6
          Me.menuFile(i) = New System.Windows.Forms.ToolStripMenuItem()
-         Me.menuFile(i).Name = "menuFile" & CStr(i)
-         Me.menuFile(i).Tag = CInt(i)
+         Me.menuFile(i).Name = "menuFile" & i
+         Me.menuFile(i).Tag = i
          Me.menuFile(i).Text = menuNames(i)
          Me.menuFileHeader.DropDownItems.Add(Me.menuFile(i))
       Next i
@@ -233,12 +233,12 @@ Partial Class Form1
 
       Me.menuClipboard(1) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuClipboard(1).Name = "menuClipboard1"
-      Me.menuClipboard(1).Tag = CInt(1)
+      Me.menuClipboard(1).Tag = 1
       Me.menuClipboard(1).Text = "copy Pod.ini"
 
       Me.menuClipboard(2) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuClipboard(2).Name = "menuClipboard2"
-      Me.menuClipboard(2).Tag = CInt(2)
+      Me.menuClipboard(2).Tag = 2
       Me.menuClipboard(2).Text = "copy Pod list"
 
       Me.menuClip.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuClipboard(1), Me.menuClipboard(2)})
@@ -255,12 +255,12 @@ Partial Class Form1
 
       Me.menuRestore(1) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuRestore(1).Name = "menuRestore1"
-      Me.menuRestore(1).Tag = CInt(1)
+      Me.menuRestore(1).Tag = 1
       Me.menuRestore(1).Text = "Default"
 
       Me.menuRestore(2) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuRestore(2).Name = "menuRestore2"
-      Me.menuRestore(2).Tag = CInt(2)
+      Me.menuRestore(2).Tag = 2
       Me.menuRestore(2).Text = "Minimal"
 
       Me.menuReset.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuRestore(1), Me.menuRestore(2)})
@@ -277,23 +277,23 @@ Partial Class Form1
 
       Me.menuShortcuts(1) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuShortcuts(1).Name = "menuShortcuts1"
-      Me.menuShortcuts(1).Tag = CInt(1)
+      Me.menuShortcuts(1).Tag = 1
       Me.menuShortcuts(1).Text = "Desktop"
 
       Me.menuShortcuts(2) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuShortcuts(2).Name = "menuShortcuts2"
-      Me.menuShortcuts(2).Tag = CInt(2)
+      Me.menuShortcuts(2).Tag = 2
       Me.menuShortcuts(2).Text = "Start Menu"
 
       Me.menuShortcuts(3) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuShortcuts(3).Name = "menuShortcuts3"
-      Me.menuShortcuts(3).Tag = CInt(3)
+      Me.menuShortcuts(3).Tag = 3
       Me.menuShortcuts(3).Text = "Send to"
       Me.menuShortcuts(3).Visible = False
 
       Me.menuShortcuts(5) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuShortcuts(5).Name = "menuShortcuts5"
-      Me.menuShortcuts(5).Tag = CInt(5)
+      Me.menuShortcuts(5).Tag = 5
       Me.menuShortcuts(5).Text = "Register Shell Extensions"
 
       ' Add submenu items to Menu "Shortcuts"
@@ -311,17 +311,17 @@ Partial Class Form1
 
       Me.menuPrefs(1) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuPrefs(1).Name = "menuPrefs1"
-      Me.menuPrefs(1).Tag = CInt(1)
+      Me.menuPrefs(1).Tag = 1
       Me.menuPrefs(1).Text = "Registry Info"
 
       Me.menuPrefs(2) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuPrefs(2).Name = "menuPrefs2"
-      Me.menuPrefs(2).Tag = CInt(2)
+      Me.menuPrefs(2).Tag = 2
       Me.menuPrefs(2).Text = "Fonts && Things"
 
       Me.menuPrefs(3) = New System.Windows.Forms.ToolStripMenuItem()
       Me.menuPrefs(3).Name = "menuPrefs3"
-      Me.menuPrefs(3).Tag = CInt(3)
+      Me.menuPrefs(3).Tag = 3
       Me.menuPrefs(3).Text = "Set Paths"
 
       ' Add submenu items to Menu "Edit"

@@ -105,17 +105,17 @@ Partial Class FormReg
         Me.menuEdit = New System.Windows.Forms.ToolStripMenuItem() With {.Text = "Edit"}
         Me.menuReset = New System.Windows.Forms.ToolStripMenuItem() With {.Text = "Reset As..."}
         ReDim menuRegistry(3)
-        Me.menuRegistry(1) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(1), .Text = "MTM1"}
-        Me.menuRegistry(2) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(2), .Text = "MTM2"}
-        Me.menuRegistry(3) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(3), .Text = "MTM Trial"}
+        Me.menuRegistry(1) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 1, .Text = "MTM1"}
+        Me.menuRegistry(2) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 2, .Text = "MTM2"}
+        Me.menuRegistry(3) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 3, .Text = "MTM Trial"}
         Me.menuReset.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuRegistry(1), Me.menuRegistry(2), Me.menuRegistry(3)})
         Me.menuOthers = New System.Windows.Forms.ToolStripMenuItem() With {.Text = "Utilities"}
         ReDim menuEx(6)
-        Me.menuEx(1) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(1), .Text = "Clear Traxx"}
-        Me.menuEx(2) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(2), .Text = "Set Traxx"}
-        Me.menuEx(3) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(3), .Text = "Clear C-pod"}
-        Me.menuEx(4) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(4), .Text = "Re-set C-pod"}
-        Me.menuEx(6) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = CInt(6), .Text = "Clear Zenlerio Extensions"}
+        Me.menuEx(1) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 1, .Text = "Clear Traxx"}
+        Me.menuEx(2) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 2, .Text = "Set Traxx"}
+        Me.menuEx(3) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 3, .Text = "Clear C-pod"}
+        Me.menuEx(4) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 4, .Text = "Re-set C-pod"}
+        Me.menuEx(6) = New System.Windows.Forms.ToolStripMenuItem() With {.Tag = 6, .Text = "Clear Zenlerio Extensions"}
         Me.menuOthers.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuEx(1), _
                 Me.menuEx(2), Me.menuEx(3), Me.menuEx(4), New System.Windows.Forms.ToolStripSeparator(), _
                 Me.menuEx(6)})
