@@ -117,7 +117,7 @@ Partial Class Form1
 
       ' -- toolbar buttons (indices 0-10) --
       ' "toolbarLeft" is the X pixel position of each toolbar button.
-      Dim toolbarLeft() As Integer = {0, MenuYOffset, 48, 72, 96, 120, 152, 176, 200, 224, 248}
+      Dim toolbarLeft() As Integer = {0, 24, 48, 72, 96, 120, 152, 176, 200, 224, 248}
       Dim toolbarText() As String = {
       "New List",        ' restore the stock pod list
       "Open",            ' open/import a Pod.ini file

@@ -5,7 +5,6 @@ Public Class Form1
    '  "InListMove" is a recursion guard flag used to *prevent infinite
    '  "Click event" loops between "List1, List2, List3" during sorting.
    Private inListMove As Boolean
-   Private Const MenuYOffset = 24
 
    ''' <summary>
    ''' Call once only: each call adds one more handler to every item, and a click would then run

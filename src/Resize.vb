@@ -57,9 +57,8 @@ Module Resize
     Public Sub DontToggleSortModeJustSetTheSortMenuCheckMarks()
 
         With Form1
-            ' LCase applies only to the literal, so sortMode must already be lower-case "yes" for
-            ' the check mark.
-            If sortMode = LCase("yes") Then
+            ' Only a lower-case "yes" sets the check mark.
+            If sortMode = "yes" Then
                 .menuSort.Checked = True
             Else
                 .menuSort.Checked = False

@@ -95,13 +95,13 @@ Module ShortcutsPlus
 
     ' Expand an environment string to its actual value
     Public Function ExpandEnvStrings(ByVal src As String) As String
-        Dim dummy As String
+        Dim trimmed As String
         ' Trim of Nothing gives "", so blank, empty or Nothing input returns "" without reaching
         ' ExpandEnvironmentVariables.
-        dummy = Trim(src)
+        trimmed = Trim(src)
         ' Len is used as a Boolean here, so any nonzero length counts as True.
-        If Len(dummy) Then
-            ExpandEnvStrings = Environment.ExpandEnvironmentVariables(dummy)
+        If Len(trimmed) Then
+            ExpandEnvStrings = Environment.ExpandEnvironmentVariables(trimmed)
         Else
             ExpandEnvStrings = ""
         End If
@@ -183,9 +183,9 @@ Module ShortcutsPlus
         Dim sLnk As String
 
         sLnk = App.Title & ".lnk"
-        sDT = Zenlerio.ShortcutsPlus.GetSpecialFolder("AllUsersDesktop")
-        sSM = Zenlerio.ShortcutsPlus.GetSpecialFolder("AllusersStartMenu")
-        sSE = Zenlerio.ShortcutsPlus.GetSpecialFolder("SendTo")
+        sDT = GetSpecialFolder("AllUsersDesktop")
+        sSM = GetSpecialFolder("AllusersStartMenu")
+        sSE = GetSpecialFolder("SendTo")
 
         With Form1
             If sTest = "desktop" Or sTest = "all" Then
@@ -231,7 +231,6 @@ Module ShortcutsPlus
         Dim sArg As String = "", sDesc As String = "", sStart As String = ""
         Dim sIcon As String = ""
         Dim sFile As String = "", sKey As String = ""
-        Dim nIndex As Integer
 
         Try
             ' Only the creating indexes need the link object and target data. The deleting indexes
@@ -248,23 +247,22 @@ Module ShortcutsPlus
             Else
                 sKey = App.Title & ".lnk"
             End If
-            nIndex = Index
-            Select Case nIndex
+            Select Case Index
                 Case 0 ' desktop
-                    sFile = Zenlerio.ShortcutsPlus.GetSpecialFolder("AllUsersDesktop")
+                    sFile = GetSpecialFolder("AllUsersDesktop")
                     oLink.CreateShortcutAt(sFile, sName, sTarget, sArg, sDesc, sStart, sIcon, 1)
                 Case 1
                     ' The check also updates the menu tick, and File.Delete runs only when the
                     ' link was found.
                     If shortcutLinkCheck("desktop") Then
-                        File.Delete(Zenlerio.ShortcutsPlus.GetSpecialFolder("AllUsersDesktop") & "\" & sKey)
+                        File.Delete(GetSpecialFolder("AllUsersDesktop") & "\" & sKey)
                     End If
                 Case 2 ' startmenu
-                    sFile = Zenlerio.ShortcutsPlus.GetSpecialFolder("AllusersStartMenu")
+                    sFile = GetSpecialFolder("AllusersStartMenu")
                     oLink.CreateShortcutAt(sFile, sName, sTarget, sArg, sDesc, sStart, sIcon, 1)
                 Case 3
                     If shortcutLinkCheck("startmenu") Then
-                        File.Delete(Zenlerio.ShortcutsPlus.GetSpecialFolder("AllusersStartMenu") & "\" & sKey)
+                        File.Delete(GetSpecialFolder("AllusersStartMenu") & "\" & sKey)
                     End If
             End Select
             If Index = 0 Or Index = 2 Or Index = 4 Then
@@ -297,7 +295,7 @@ Module ShortcutsPlus
             sDesc = "INI Swapper"
             sStart = App.Path
             sIcon = sTarget & ", 0"
-            sDir = Zenlerio.ShortcutsPlus.GetSpecialFolder("desktop")
+            sDir = GetSpecialFolder("desktop")
 
             oLink.CreateShortcutAt(sDir, sName, sTarget, sArg, sDesc, sStart,
                 sIcon, 1)

@@ -36,7 +36,7 @@ Module mRegStuff
         End If
 
         ' Get all names
-        allKeys = (Reg.GetAllValues)
+        allKeys = Reg.GetAllValues
         Reg.CloseRegistry()
         ' Returns whatever GetAllValues produced, converted from Object to String().
         GetAllKeyNames = allKeys
