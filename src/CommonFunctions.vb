@@ -44,9 +44,9 @@ Module CommonFunctions
 
     Sub getUserPreferences(Optional ByVal calledFrom As String = "")
 
-        For aa = 0 To 3
+        For i = 0 To 3
 
-            Dim FPath As String = "path(" & aa & ")"
+            Dim FPath As String = "path(" & i & ")"
             Dim thisPath As String = GetSetting(App.Title,
                                                 "userDir",
                                                 FPath,
@@ -56,8 +56,8 @@ Module CommonFunctions
             ' in place.
             If doesFileExist(thisPath) Then
 
-                If calledFrom = "preferences" Then formDirectories.userDir(aa).Text = thisPath
-                userPaths(aa) = thisPath
+                If calledFrom = "preferences" Then formDirectories.userDir(i).Text = thisPath
+                userPaths(i) = thisPath
 
             End If
 
@@ -282,8 +282,7 @@ Module CommonFunctions
 
         If File.Exists(PATH_TO_MTM_EXE) Then
 
-            Dim MTMEXE As New FileInfo(PATH_TO_MTM_EXE)
-            FileByteLength = MTMEXE.Length
+            FileByteLength = New FileInfo(PATH_TO_MTM_EXE).Length
 
         End If
 
@@ -339,9 +338,7 @@ Module CommonFunctions
         Try
             If File.Exists(MonsterINI) Then
 
-                Dim MIlines = File.ReadAllLines(MonsterINI)
-
-                For Each line In MIlines
+                For Each line In File.ReadAllLines(MonsterINI)
 
                     Dim match = Regex.Match(line, "^\s*podLimit\s*=\s*(\d+)", RegexOptions.IgnoreCase)
                     Dim limit As Integer

@@ -76,11 +76,11 @@ Public Class formDirectories
 
         ' If keep-on-top option selected in UI, enable the associated text field and label
 
-        Dim Enabled As Boolean = opKeepOnTop(1).Checked
-        txtKeepOnTop.Enabled = Enabled
-        lblKeepOnTop.Enabled = Enabled
+        Dim sortOn As Boolean = opKeepOnTop(1).Checked
+        txtKeepOnTop.Enabled = sortOn
+        lblKeepOnTop.Enabled = sortOn
         ' A disabled box takes the group box's background so it blends in.
-        txtKeepOnTop.BackColor = If(Enabled, EnabledBack, frmKeepOnTop.BackColor)
+        txtKeepOnTop.BackColor = If(sortOn, EnabledBack, frmKeepOnTop.BackColor)
 
     End Sub
 

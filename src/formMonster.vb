@@ -170,19 +170,19 @@ Public Class formMonster
         Using dlg As New FontDialog() With {.ShowEffects = True}
             If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
 
-            Dim pitboardFont As Font = dlg.Font
-            Dim selectedFont = pitboardFont.Name
+            Dim pickedFont As Font = dlg.Font
+            Dim selectedFont = pickedFont.Name
 
             ' The name is repeated three times with the style on the last part, e.g. Arial bold
             ' gives "Arial,Arial,Arial Bold".
             Dim fontName As String = selectedFont & "," & selectedFont & "," & selectedFont
-            If pitboardFont.Bold Then fontName &= " Bold"
-            If pitboardFont.Italic Then fontName &= " Italic"
+            If pickedFont.Bold Then fontName &= " Bold"
+            If pickedFont.Italic Then fontName &= " Italic"
             labelVal(index).Text = fontName
 
             ' Sizes are rounded to whole points and stored negative: 12 pt on Medium gives
             ' "-10,-10,-12"; SmallLCD and Small use the -9 prefix.
-            Dim FontSize As Integer = CInt(pitboardFont.SizeInPoints)
+            Dim FontSize As Integer = CInt(pickedFont.SizeInPoints)
             If index = 0 OrElse index = 1 Then
                 labelVal(index + 4).Text = "-9,-9,-" & FontSize
             Else
